@@ -228,7 +228,7 @@ Public Class frmMain
                             Case "AudioRate"
                                 ' Values outside each range are ignored and the earlier value is
                                 ' kept.
-                                If val >= 0 And val <= 3 Then baseInfo.AudioRate = val
+                                If val >= 0 And val <= 2 Then baseInfo.AudioRate = val
                             Case "Bitrate"
                                 If val >= 0 And val <= 6 Then baseInfo.Bitrate = val
                             Case "xwmBitrate"
