@@ -69,8 +69,8 @@ Public Class AudioConverter
         Return inFile.Substring(0, inFile.LastIndexOf("."c))
     End Function
     Public Shared Function GetFileName(ByVal inFile As String) As String
-        ' With no backslash the whole string is returned.
-        Return inFile.Substring(inFile.LastIndexOf("\"c) + 1)
+        ' Cuts at the last backslash or slash; with neither the whole string is returned.
+        Return inFile.Substring(inFile.LastIndexOfAny({"\"c, "/"c}) + 1)
     End Function
 
     Private FileInfo As AudioInfo
@@ -149,7 +149,7 @@ Public Class AudioConverter
             ' The first stage always makes a 48k stereo wav in the temp directory; the user's
             ' rate, channel and bitrate choices apply only to the last mpeg stage of the reverse
             ' conversions.
-            mpeg.StartInfo.Arguments = String.Format("-i ""{0}"" -y -ar 48k -ac 2 -ab 192k ""{2}\{1}.wav", _
+            mpeg.StartInfo.Arguments = String.Format("-i ""{0}"" -y -ar 48k -ac 2 -ab 192k ""{2}\{1}.wav""", _
                                                      args.File, fileNAme, trashDir)
             If args.Type = AudioConvertType.AudioFuz Then
                 xWMA.StartInfo.Arguments = String.Format("-b {0} ""{2}\{1}.wav"" ""{2}\{1}.xwm""", _
@@ -307,6 +307,7 @@ Public Class AudioConverter
             ' it again.
             fuzExtractedTrash = New String(3) {}
         End If
+        fuz.WaitForExit()
         Select Case fuz.ExitCode
             Case 0
                 RaiseEvent Finished(2)
@@ -329,6 +330,7 @@ Public Class AudioConverter
         Do Until xWMA.StandardOutput.EndOfStream Or CancelAll
             inputLine.Append(Char.ConvertFromUtf32(xWMA.StandardOutput.Read))
         Loop
+        xWMA.WaitForExit()
         Select Case xWMA.ExitCode
             Case 0
                 ' Exit code 0 alone is not taken as success; these messages in the output still
@@ -375,6 +377,7 @@ Public Class AudioConverter
             mpeg.Kill()
             Exit Sub
         End If
+        mpeg.WaitForExit()
         Select Case mpeg.ExitCode
             Case 0
                 RaiseEvent Finished(0)

@@ -1,0 +1,70 @@
+''' <summary>Conversions as Convert selected joins them, through the tools in bin/ of the test output.</summary>
+Public Class ConversionTests
+    Inherits ConverterTestBase
+
+    Private Shared Function Probe(ByVal file As String) As String
+        Return Run("ffprobe", "-v error -show_entries stream=codec_name,sample_rate,channels,bit_rate -of csv=p=0 """ & file & """").Trim()
+    End Function
+
+    <Fact>
+    Public Sub AudioGivesXwmBesideIt()
+        Drop(MakeAudio("song.mp3"))
+        ConvertChecked()
+        Assert.Equal("wmav2,48000,2,48000", Probe(WorkFile("song.xwm")))
+        Assert.Equal("Idle", Main.lstFiles.Items(0).SubItems(1).Text)
+        Assert.False(Directory.Exists(TempFolderOf("song")))
+    End Sub
+
+    <Fact>
+    Public Sub WavWithLipFileGivesFuz()
+        Dim lip As Byte() = Text.Encoding.ASCII.GetBytes("LIPDATA")
+        File.WriteAllBytes(WorkFile("tone.lip"), lip)
+        Drop(MakeAudio("tone.wav"))
+        Files()(0).LipFile = WorkFile("tone.lip")
+        Main.rbConvertToFuz.Checked = True
+        ConvertChecked()
+        Dim fuz As Byte() = File.ReadAllBytes(WorkFile("tone.fuz"))
+        Assert.Equal("FUZE", Text.Encoding.ASCII.GetString(fuz, 0, 4))
+        Assert.Equal({1, lip.Length}, {BitConverter.ToInt32(fuz, 4), BitConverter.ToInt32(fuz, 8)})
+        Assert.Equal(lip, fuz.Skip(12).Take(lip.Length))
+        Assert.Equal("RIFF", Text.Encoding.ASCII.GetString(fuz, 12 + lip.Length, 4))
+        Assert.False(File.Exists(WorkFile("tone.xwm")))
+    End Sub
+
+    <Fact>
+    Public Sub XwmGivesAudioAtTheChosenRateChannelsAndBitrate()
+        Drop(MakeAudio("music.xwm", "-c:a wmav2 -f wav"))
+        Main.cmbAudioRate.SelectedIndex = 0
+        Main.cmbBitRate.SelectedIndex = 2
+        Main.rbChannelOne.Checked = True
+        ConvertChecked()
+        Assert.Equal("mp3,44100,1,64000", Probe(WorkFile("music.mp3")))
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub FuzGivesMp3AndKeepsTheLipOnlyWhenAsked(ByVal keepLip As Boolean)
+        Dim xwm As Byte() = File.ReadAllBytes(MakeAudio("part.xwm", "-c:a wmav2 -f wav"))
+        Dim lip As Byte() = Text.Encoding.ASCII.GetBytes("LIPDATA")
+        File.WriteAllBytes(WorkFile("voice.fuz"), Text.Encoding.ASCII.GetBytes("FUZE").Concat(BitConverter.GetBytes(1)) _
+                           .Concat(BitConverter.GetBytes(lip.Length)).Concat(lip).Concat(xwm).ToArray())
+        Drop(WorkFile("voice.fuz"))
+        Main.chkKeepLipFile.Checked = keepLip
+        ConvertChecked()
+        Assert.StartsWith("mp3,48000,2", Probe(WorkFile("voice.mp3")))
+        Assert.Equal(keepLip, File.Exists(WorkFile("voice.lip")))
+        Assert.False(File.Exists(WorkFile("voice.xwm")))
+        Assert.False(Directory.Exists(TempFolderOf("voice")))
+    End Sub
+
+    <Fact>
+    Public Sub InputThatIsNotAudioFailsItsStage()
+        File.WriteAllText(WorkFile("notes.mp3"), "not audio")
+        Drop(WorkFile("notes.mp3"))
+        ConvertChecked()
+        Assert.Equal("ffmpeg failed", Main.lstFiles.Items(0).SubItems(1).Text)
+        Assert.False(File.Exists(WorkFile("notes.xwm")))
+        Assert.False(Directory.Exists(TempFolderOf("notes")))
+    End Sub
+End Class
