@@ -287,7 +287,7 @@ Public Class AudioConverter
         ' process and leaves before reading the exit code.
         If CancelAll Then
             RaiseEvent Errored(2)
-            fuz.Kill()
+            If Not fuz.HasExited Then fuz.Kill()
             Exit Sub
         End If
         If fuzExtractedTrash(0) IsNot Nothing Then
@@ -330,6 +330,11 @@ Public Class AudioConverter
         Do Until xWMA.StandardOutput.EndOfStream Or CancelAll
             inputLine.Append(Char.ConvertFromUtf32(xWMA.StandardOutput.Read))
         Loop
+        If CancelAll Then
+            RaiseEvent Errored(1)
+            If Not xWMA.HasExited Then xWMA.Kill()
+            Exit Sub
+        End If
         xWMA.WaitForExit()
         Select Case xWMA.ExitCode
             Case 0
@@ -341,10 +346,6 @@ Public Class AudioConverter
                     RaiseEvent Info(LangHandler.GetString("xwmBadParams"))
                     RaiseEvent Debug(inputLine.ToString())
                     RaiseEvent Errored(1)
-                    Exit Sub
-                ElseIf CancelAll Then
-                    RaiseEvent Errored(1)
-                    xWMA.Kill()
                     Exit Sub
                 End If
                 RaiseEvent Finished(1)
@@ -374,7 +375,7 @@ Public Class AudioConverter
         Loop
         If CancelAll Then
             RaiseEvent Errored(0)
-            mpeg.Kill()
+            If Not mpeg.HasExited Then mpeg.Kill()
             Exit Sub
         End If
         mpeg.WaitForExit()

@@ -334,7 +334,8 @@ Public Class frmMain
         Next
     End Sub
     Private Sub btnCancelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelAll.Click
-        activeConverters.ForEach(Sub(conv) conv.Cancel())
+        ' A copy is walked, as each cancelled reader removes its converter from activeConverters.
+        activeConverters.ToList().ForEach(Sub(conv) conv.Cancel())
     End Sub
     Private Sub cmbAudioRate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAudioRate.SelectedIndexChanged
         If lstFiles.Items.Count = 0 Then Exit Sub
@@ -368,6 +369,10 @@ Public Class frmMain
         gpChannels.Visible = Not (rbConvertToXWM.Checked Or rbConvertToFuz.Checked)
         gpCodec.Visible = Not (rbConvertToXWM.Checked Or rbConvertToFuz.Checked)
         gpLipFile.Visible = rbConvertToFuz.Checked
+        ' An audio file's type follows the choice; .xwm and .fuz files keep their own.
+        If lstFiles.Items.Count > 0 AndAlso ActFile.Type <= AudioConverter.AudioConvertType.AudioFuz Then
+            ActFile.Type = If(rbConvertToFuz.Checked, AudioConverter.AudioConvertType.AudioFuz, AudioConverter.AudioConvertType.AudioXwm)
+        End If
         chkKeepLipFile.Visible = False
         ' The keep-lip box is shown only when the event comes from the fuz-to-audio option.
         If sender.Equals(rbConvertFuzOut) Then chkKeepLipFile.Visible = True

@@ -67,4 +67,51 @@ Public Class ConversionTests
         Assert.False(File.Exists(WorkFile("notes.xwm")))
         Assert.False(Directory.Exists(TempFolderOf("notes")))
     End Sub
+
+    <Fact>
+    Public Sub AudioToFuzWithoutLipFileIsCancelledThenConvertsAsXwm()
+        Drop(MakeAudio("tone.wav"))
+        Main.rbConvertToFuz.Checked = True
+        ConvertChecked()
+        Assert.Contains("Missing lip file!" & vbLf & "Conversion cancelled!", Main.rtbInfo.Text)
+        Assert.Equal("ffmpeg failed", Main.lstFiles.Items(0).SubItems(1).Text)
+        Assert.False(File.Exists(WorkFile("tone.fuz")) Or File.Exists(WorkFile("tone.xwm")))
+        Main.rbConvertToXWM.Checked = True
+        ConvertChecked()
+        Assert.True(File.Exists(WorkFile("tone.xwm")))
+        Assert.False(File.Exists(WorkFile("tone.fuz")))
+    End Sub
+
+    <Fact>
+    Public Sub CancelAllStopsEveryConversion()
+        ' Each input is a named pipe that ffmpeg fills in real time, so the first stage lasts a minute.
+        Dim writers As New List(Of Process)
+        For Each name As String In {"first.mp3", "second.mp3"}
+            Run("mkfifo", WorkFile(name))
+            writers.Add(Process.Start("ffmpeg", String.Format("-v quiet -re -f lavfi -i sine=d=60 -y ""{0}""", WorkFile(name))))
+            Drop(WorkFile(name))
+        Next
+        Try
+            Main.btnConvert.PerformClick()
+            WaitFor(Function() File.Exists(Path.Combine(TempFolderOf("first"), "first.wav")) AndAlso
+                        File.Exists(Path.Combine(TempFolderOf("second"), "second.wav")))
+            ' As a slow Cancel would, each converter's cancel message waits until its reader has ended
+            ' and dropped it from the list that Cancel all walks.
+            Dim active As List(Of AudioConverter) = Field(Of List(Of AudioConverter))("activeConverters")
+            For Each converter As AudioConverter In active.ToList()
+                AddHandler converter.Info, Sub(txt As String) Threading.SpinWait.SpinUntil(Function() Not active.Contains(converter), 5000)
+            Next
+            Main.btnCancelAll.PerformClick()
+            WaitFor(Function() Main.lstFiles.Items.Cast(Of ListViewItem).All(Function(r) r.SubItems(1).Text = "ffmpeg failed"))
+        Finally
+            writers.ForEach(Sub(w) If Not w.HasExited Then w.Kill())
+        End Try
+        Assert.Contains("Conversion cancelled!", Main.rtbInfo.Text)
+        Assert.False(Directory.Exists(TempFolderOf("first")) Or Directory.Exists(TempFolderOf("second")))
+        Assert.False(File.Exists(WorkFile("first.xwm")) Or File.Exists(WorkFile("second.xwm")))
+        Main.btnInvertSelection.PerformClick()
+        Drop(MakeAudio("after.wav"))
+        ConvertChecked()
+        Assert.True(File.Exists(WorkFile("after.xwm")))
+    End Sub
 End Class
