@@ -287,7 +287,7 @@ Public Class AudioConverter
         ' process and leaves before reading the exit code.
         If CancelAll Then
             RaiseEvent Errored(2)
-            If Not fuz.HasExited Then fuz.Kill()
+            KillRunning(fuz)
             Exit Sub
         End If
         If fuzExtractedTrash(0) IsNot Nothing Then
@@ -332,7 +332,7 @@ Public Class AudioConverter
         Loop
         If CancelAll Then
             RaiseEvent Errored(1)
-            If Not xWMA.HasExited Then xWMA.Kill()
+            KillRunning(xWMA)
             Exit Sub
         End If
         xWMA.WaitForExit()
@@ -375,7 +375,7 @@ Public Class AudioConverter
         Loop
         If CancelAll Then
             RaiseEvent Errored(0)
-            If Not mpeg.HasExited Then mpeg.Kill()
+            KillRunning(mpeg)
             Exit Sub
         End If
         mpeg.WaitForExit()
@@ -393,6 +393,14 @@ Public Class AudioConverter
                 Cancel()
         End Select
         RaiseEvent Debug(inputLine.ToString)
+    End Sub
+    Private Shared Sub KillRunning(ByVal stage As Process)
+        ' Kill throws when the process has ended already, or ends meanwhile; then nothing is left to
+        ' stop.
+        Try
+            stage.Kill()
+        Catch
+        End Try
     End Sub
     Private Sub ClearGarbage()
         ' The Exists check lets this run more than once, as when Cancel follows a stage error; a
