@@ -370,7 +370,7 @@ Public Class frmMain
         gpCodec.Visible = Not (rbConvertToXWM.Checked Or rbConvertToFuz.Checked)
         gpLipFile.Visible = rbConvertToFuz.Checked
         ' An audio file's type follows the choice; .xwm and .fuz files keep their own.
-        If lstFiles.Items.Count > 0 AndAlso ActFile.Type <= AudioConverter.AudioConvertType.AudioFuz Then
+        If lstFiles.SelectedItems.Count > 0 AndAlso ActFile.Type <= AudioConverter.AudioConvertType.AudioFuz Then
             ActFile.Type = If(rbConvertToFuz.Checked, AudioConverter.AudioConvertType.AudioFuz, AudioConverter.AudioConvertType.AudioXwm)
         End If
         chkKeepLipFile.Visible = False
