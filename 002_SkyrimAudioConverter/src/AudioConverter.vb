@@ -290,9 +290,11 @@ Public Class AudioConverter
             KillRunning(fuz)
             Exit Sub
         End If
-        If fuzExtractedTrash(0) IsNot Nothing Then
-            ' File.Move throws when the destination exists, so the deletes come first; File.Delete
-            ' does nothing when the file is missing.
+        fuz.WaitForExit()
+        ' The extracted files exist only when the tool ended with 0; otherwise the exit code below
+        ' reports the failure. File.Move throws when the destination exists, so the deletes come
+        ' first; File.Delete does nothing when the file is missing.
+        If fuz.ExitCode = 0 AndAlso fuzExtractedTrash(0) IsNot Nothing Then
             File.Delete(fuzExtractedTrash(1))
             File.Delete(fuzExtractedTrash(3))
             File.Move(fuzExtractedTrash(2), fuzExtractedTrash(3))
@@ -307,7 +309,6 @@ Public Class AudioConverter
             ' it again.
             fuzExtractedTrash = New String(3) {}
         End If
-        fuz.WaitForExit()
         Select Case fuz.ExitCode
             Case 0
                 RaiseEvent Finished(2)
@@ -394,18 +395,24 @@ Public Class AudioConverter
         End Select
         RaiseEvent Debug(inputLine.ToString)
     End Sub
-    Private Shared Sub KillRunning(ByVal stage As Process)
+    Private Sub KillRunning(ByVal stage As Process)
         ' Kill throws when the process has ended already, or ends meanwhile; then nothing is left to
-        ' stop.
+        ' stop. Once it has ended, the temp directory that Cancel could not delete goes.
         Try
             stage.Kill()
+            stage.WaitForExit()
         Catch
         End Try
+        ClearGarbage()
     End Sub
     Private Sub ClearGarbage()
         ' The Exists check lets this run more than once, as when Cancel follows a stage error; a
-        ' Nothing trashDir also makes Exists return False.
-        If IO.Directory.Exists(trashDir) Then IO.Directory.Delete(trashDir, True)
+        ' Nothing trashDir also makes Exists return False. A file that a running stage still holds
+        ' open stops the delete; KillRunning clears it again after that stage.
+        Try
+            If IO.Directory.Exists(trashDir) Then IO.Directory.Delete(trashDir, True)
+        Catch ex As IOException
+        End Try
         RaiseEvent Debug("Cleared temp directory")
     End Sub
     Public Sub Cancel()

@@ -8,6 +8,7 @@ Public NotInheritable Class LangHandler
         ' Calling with the current language returns at once and leaves the control texts as they
         ' are.
         If lang = _lang Then Exit Sub
+        Dim oldNone As String = GetString("lstStatusNone")
         _lang = lang
         ' Writes to form controls, so call this on the UI thread.
         frmMain.colFileName.Text = GetString("ColFilename")
@@ -33,9 +34,9 @@ Public NotInheritable Class LangHandler
         frmMain.btnRemoveFiles.Text = GetString("btnRemoveSelected")
         frmMain.btnCancelAll.Text = GetString("btnCancelAll")
 
-        ' Every row's status is reset, replacing whatever status it showed.
+        ' Idle rows take the new language; a row's conversion status is kept as it was shown.
         For Each item As ListViewItem In frmMain.lstFiles.Items
-            item.SubItems(1).Text = GetString("lstStatusNone")
+            If item.SubItems(1).Text = oldNone Then item.SubItems(1).Text = GetString("lstStatusNone")
         Next
     End Sub
 

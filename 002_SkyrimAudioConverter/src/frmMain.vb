@@ -57,15 +57,15 @@ Public Class frmMain
     Private files As List(Of AudioConverter.AudioInfo)
     ''' <summary>
     ''' Non-empty while a batch runs. Language switching and new conversions are blocked until it
-    ''' empties.
+    ''' empties. Reader threads remove from it, so changes and copies are made under SyncLock.
     ''' </summary>
     Private activeConverters As List(Of AudioConverter)
     Private baseInfo As AudioConverter.AudioInfo
 #End Region
 #Region "Properties"
     ''' <summary>
-    ''' Needs a selected row, or Item(0) throws. Callers only check Items.Count and rely on row 0
-    ''' being selected when the first file is added.
+    ''' Needs a selected row, or Item(0) throws, so callers check SelectedItems.Count first. Row 0
+    ''' is selected when the first file is added.
     ''' </summary>
     Private ReadOnly Property CurFile() As Integer 'Current file
         Get
@@ -318,47 +318,58 @@ Public Class frmMain
             ' Finished with code 4 marks the end of a file and drops its converter. Other codes
             ' report a finished stage and index trantab in UpdateStatus.
             AddHandler converter.Finished, Sub(code As Integer)
-                                               If code = 4 Then activeConverters.Remove(converter)
+                                               SyncLock activeConverters
+                                                   If code = 4 Then activeConverters.Remove(converter)
+                                               End SyncLock
                                                UpdateStatus(itm, code, True)
                                            End Sub
             ' Any error ends the file, so the converter is always removed here.
             AddHandler converter.Errored, Sub(code As Integer)
-                                              activeConverters.Remove(converter)
+                                              SyncLock activeConverters
+                                                  activeConverters.Remove(converter)
+                                              End SyncLock
                                               UpdateStatus(itm, code, False)
                                           End Sub
             AddHandler converter.Info, Sub(txt As String) UpdateText(txt)
             AddHandler converter.Debug, Sub(txt As String)
                                         End Sub
+            ' Added before Convert, as a stage that fails or ends at once removes it again.
+            SyncLock activeConverters
+                activeConverters.Add(converter)
+            End SyncLock
             converter.Convert(files(i.Index))
-            activeConverters.Add(converter)
         Next
     End Sub
     Private Sub btnCancelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelAll.Click
         ' A copy is walked, as each cancelled reader removes its converter from activeConverters.
-        activeConverters.ToList().ForEach(Sub(conv) conv.Cancel())
+        Dim running As List(Of AudioConverter)
+        SyncLock activeConverters
+            running = activeConverters.ToList()
+        End SyncLock
+        running.ForEach(Sub(conv) conv.Cancel())
     End Sub
     Private Sub cmbAudioRate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAudioRate.SelectedIndexChanged
-        If lstFiles.Items.Count = 0 Then Exit Sub
+        If lstFiles.SelectedItems.Count = 0 Then Exit Sub
         ActFile.AudioRate = cmbAudioRate.SelectedIndex
     End Sub
     Private Sub cmbBitRate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbBitRate.SelectedIndexChanged
-        If lstFiles.Items.Count = 0 Then Exit Sub
+        If lstFiles.SelectedItems.Count = 0 Then Exit Sub
         ActFile.Bitrate = cmbBitRate.SelectedIndex
     End Sub
     Private Sub cmbXWMBitrate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbXWMBitrate.SelectedIndexChanged
-        If lstFiles.Items.Count = 0 Then Exit Sub
+        If lstFiles.SelectedItems.Count = 0 Then Exit Sub
         ActFile.xwmBitrate = cmbXWMBitrate.SelectedIndex
     End Sub
     Private Sub rbChannelOneTwo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbChannelTwo.CheckedChanged, rbChannelOne.CheckedChanged
-        If lstFiles.Items.Count = 0 Then Exit Sub
+        If lstFiles.SelectedItems.Count = 0 Then Exit Sub
         ActFile.Channels = If(rbChannelTwo.Checked, 2, 1)
     End Sub
     Private Sub cmbCodec_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCodec.SelectedIndexChanged
-        If lstFiles.Items.Count = 0 Then Exit Sub
+        If lstFiles.SelectedItems.Count = 0 Then Exit Sub
         ActFile.Codec = cmbCodec.SelectedIndex
     End Sub
     Private Sub chkKeepLipFile_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKeepLipFile.CheckedChanged
-        If lstFiles.Items.Count = 0 Then Exit Sub
+        If lstFiles.SelectedItems.Count = 0 Then Exit Sub
         ActFile.KeepLip = chkKeepLipFile.Checked
     End Sub
     Private Sub rbConvertXWMFuz_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbConvertFuzOut.CheckedChanged, rbConvertXWMOut.CheckedChanged, rbConvertToFuz.CheckedChanged, rbConvertToXWM.CheckedChanged
@@ -379,7 +390,7 @@ Public Class frmMain
     End Sub
 
     Private Sub btnSelectLip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectLip.Click
-        If lstFiles.Items.Count = 0 Then Exit Sub
+        If lstFiles.SelectedItems.Count = 0 Then Exit Sub
         Dim dlg As New OpenFileDialog
         dlg.Filter = LangHandler.GetString("LipFilter")
         dlg.CheckFileExists = True

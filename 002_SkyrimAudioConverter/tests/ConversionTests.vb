@@ -61,11 +61,14 @@ Public Class ConversionTests
     <Fact>
     Public Sub InputThatIsNotAudioFailsItsStage()
         File.WriteAllText(WorkFile("notes.mp3"), "not audio")
-        Drop(WorkFile("notes.mp3"))
+        ' A damaged .fuz whose lip size is -1: the extractor fails and writes nothing.
+        File.WriteAllBytes(WorkFile("broken.fuz"), Text.Encoding.ASCII.GetBytes("FUZE").Concat(BitConverter.GetBytes(1)) _
+                           .Concat(BitConverter.GetBytes(-1)).ToArray())
+        Drop(WorkFile("notes.mp3"), WorkFile("broken.fuz"))
         ConvertChecked()
-        Assert.Equal("ffmpeg failed", Main.lstFiles.Items(0).SubItems(1).Text)
-        Assert.False(File.Exists(WorkFile("notes.xwm")))
-        Assert.False(Directory.Exists(TempFolderOf("notes")))
+        Assert.Equal({"ffmpeg failed", "fuzE failed"}, Main.lstFiles.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(1).Text))
+        Assert.False(File.Exists(WorkFile("notes.xwm")) Or File.Exists(WorkFile("broken.mp3")))
+        Assert.False(Directory.Exists(TempFolderOf("notes")) Or Directory.Exists(TempFolderOf("broken")))
     End Sub
 
     <Fact>

@@ -46,6 +46,11 @@ Public Class FormTests
         Assert.Equal({WorkFile("a.xwm"), WorkFile("c.fuz")}, Main.lstFiles.Items.Cast(Of ListViewItem).Select(Function(r) r.Text))
         Assert.Equal({WorkFile("a.xwm"), WorkFile("c.fuz")}, Files().Select(Function(f) f.File))
         Assert.Equal({0, 2}, Files().Select(Function(f) f.Bitrate))
+        ' With the selected row removed, no row is selected and a changed setting goes to none.
+        Main.lstFiles.Items(0).Checked = True
+        Main.btnRemoveFiles.PerformClick()
+        Main.cmbBitRate.SelectedIndex = 5
+        Assert.Equal(2, Files().Single().Bitrate)
     End Sub
 
     <Fact>
