@@ -47,7 +47,7 @@ Public Class AudioConverter
         End Sub
     End Class
     ''' <summary>
-    ''' Values 0 and 1 must stay the audio-source types; code compares Type &lt;= 1.
+    ''' Values 0 and 1 must stay the audio-source types; code compares Type &lt;= AudioFuz.
     ''' </summary>
     Public Enum AudioConvertType As Integer
         AudioXwm = 0 '.mp3/aiff/flac/ogg/wav/aac -> .xwm
@@ -134,30 +134,30 @@ Public Class AudioConverter
         FileInfo = args
         Dim audioRate() As String
         Dim bitrate() As String
-        Dim outFile, trash As String
+        Dim mpegArguments As String
         Dim AudioName As String = GetFileWithoutExt(args.File)
-        Dim fileNAme As String = GetFileName(AudioName)
+        Dim fileName As String = GetFileName(AudioName)
         ' The temp directory is the startup folder plus the bare file name. For example,
         ' "C:\m\song.mp3" gives "<startup>\song", so files with the same base name share one.
         trashDir = Application.StartupPath & _
-                     If(Application.StartupPath.EndsWith("\"), "", "\") & fileNAme
+                     If(Application.StartupPath.EndsWith("\"), "", "\") & fileName
         IO.Directory.CreateDirectory(trashDir)
         Dim xwmBitrates As Integer() = {32000, 48000, 64000, 96000, 160000, 192000}
         ' xwmBitrate must be 0 to 5, else this throws IndexOutOfRangeException.
         Dim xwmBitrate As Integer = xwmBitrates(args.xwmBitrate)
-        If args.Type <= 1 Then
+        If args.Type <= AudioConvertType.AudioFuz Then
             ' The first stage always makes a 48k stereo wav in the temp directory; the user's
             ' rate, channel and bitrate choices apply only to the last mpeg stage of the reverse
             ' conversions.
             mpeg.StartInfo.Arguments = String.Format("-i ""{0}"" -y -ar 48k -ac 2 -ab 192k ""{2}\{1}.wav""", _
-                                                     args.File, fileNAme, trashDir)
+                                                     args.File, fileName, trashDir)
             If args.Type = AudioConvertType.AudioFuz Then
                 xWMA.StartInfo.Arguments = String.Format("-b {0} ""{2}\{1}.wav"" ""{2}\{1}.xwm""", _
-                                                         xwmBitrate.ToString, fileNAme, _
+                                                         xwmBitrate.ToString, fileName, _
                                                          trashDir)
                 ' The .fuz is written beside the source, built from the lip file and the temp xwm.
                 fuz.StartInfo.Arguments = String.Format("-c ""{0}.fuz"" ""{1}"" ""{3}\{2}.xwm""", _
-                                                         AudioName, args.LipFile, fileNAme, _
+                                                         AudioName, args.LipFile, fileName, _
                                                          trashDir)
                 ' Cancel sets CancelAll, so the mpeg stage that Convert starts next kills its
                 ' process and raises Errored(0) instead of converting.
@@ -170,7 +170,7 @@ Public Class AudioConverter
             Else
                 ' Here the xwm goes beside the source; the temp wav is only an intermediate.
                 xWMA.StartInfo.Arguments = String.Format("-b {0} ""{2}\{1}.wav"" ""{3}.xwm""", _
-                                                         xwmBitrate.ToString, fileNAme, trashDir, AudioName)
+                                                         xwmBitrate.ToString, fileName, trashDir, AudioName)
             End If
             Exit Sub
         End If
@@ -178,31 +178,30 @@ Public Class AudioConverter
             ' Extraction writes the .lip and .xwm beside the .fuz; fuzReader then moves them into
             ' the temp directory.
             fuz.StartInfo.Arguments = String.Format("-e ""{0}""", args.File)
-            trash = Path.Combine(trashDir, fileNAme & ".lip")
             fuzExtractedTrash(0) = String.Format("{0}.lip", AudioName)
-            fuzExtractedTrash(1) = trash
-            Dim tmpfile = Path.Combine(trashDir, fileNAme & ".xwm")
+            fuzExtractedTrash(1) = Path.Combine(trashDir, fileName & ".lip")
+            Dim tmpfile = Path.Combine(trashDir, fileName & ".xwm")
             fuzExtractedTrash(2) = String.Format("{0}.xwm", AudioName)
             fuzExtractedTrash(3) = tmpfile
             xWMA.StartInfo.Arguments = String.Format("-b {0} ""{1}"" ""{3}\{2}.wav""", _
-                                                     xwmBitrate.ToString, tmpfile, fileNAme, trashDir)
+                                                     xwmBitrate.ToString, tmpfile, fileName, trashDir)
         Else
             xWMA.StartInfo.Arguments = String.Format("-b {0} ""{1}.xwm"" ""{3}\{2}.wav""", _
                                                      xwmBitrate.ToString, _
-                                                     AudioName, fileNAme, trashDir)
+                                                     AudioName, fileName, trashDir)
         End If
-        outFile = ""
+        mpegArguments = ""
         ' Final stage: temp wav to the chosen format beside the source. For example,
         ' "C:\m\song.xwm" with Codec 1 gives "C:\m\song.mp3".
-        outFile &= String.Format("-i ""{1}\{0}.wav"" -y ", fileNAme, trashDir)
+        mpegArguments &= String.Format("-i ""{1}\{0}.wav"" -y ", fileName, trashDir)
         audioRate = {"44.1k", "48k", "96k"}
         ' AudioRate must be 0 to 2, else this throws IndexOutOfRangeException.
-        outFile &= String.Format("-ar {0} ", audioRate(args.AudioRate))
+        mpegArguments &= String.Format("-ar {0} ", audioRate(args.AudioRate))
         ' Any value other than 2 gives mono.
-        outFile &= String.Format("-ac {0} ", If(args.Channels = 2, "2", "1"))
+        mpegArguments &= String.Format("-ac {0} ", If(args.Channels = 2, "2", "1"))
         bitrate = {"32k", "48k", "64k", "96k", "128k", "192k", "256k"}
         ' Bitrate must be 0 to 6, else this throws IndexOutOfRangeException.
-        outFile &= String.Format("-ab {0} ", bitrate(args.Bitrate))
+        mpegArguments &= String.Format("-ab {0} ", bitrate(args.Bitrate))
         Select Case args.Codec
             Case 0
                 AudioName &= ".aiff"
@@ -217,8 +216,8 @@ Public Class AudioConverter
             Case Else
                 AudioName = args.File
         End Select
-        outFile &= """" & AudioName & """"
-        mpeg.StartInfo.Arguments = outFile
+        mpegArguments &= """" & AudioName & """"
+        mpeg.StartInfo.Arguments = mpegArguments
     End Sub
 
     ''' <summary>
