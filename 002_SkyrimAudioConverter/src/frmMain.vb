@@ -27,8 +27,8 @@ Public Class frmMain
         If Me.InvokeRequired Then
             Me.Invoke(New UpdateStatusDelegate(AddressOf UpdateStatus), itm, status, isGood)
         Else
-            ' Code 4 must be handled before trantab is used: trantab has indices 0 to 2 only, so
-            ' trantab(4) would throw.
+            ' Code 4 must be handled before stageNames is used: stageNames has indices 0 to 2 only,
+            ' so stageNames(4) would throw.
             If status = 4 And isGood Then
                 itm.SubItems(1).Text = LangHandler.GetString("lstStatusNone")
                 UncheckItem(itm)
@@ -36,11 +36,11 @@ Public Class frmMain
             End If
             ' Stage names by status code: 0 ffmpeg, 1 xWMA, 2 fuzE, in the same order as
             ' Converters.
-            Dim trantab() As String = New String(2) {"ffmpeg", "xWMA", "fuzE"}
+            Dim stageNames() As String = New String(2) {"ffmpeg", "xWMA", "fuzE"}
             If isGood Then
-                itm.SubItems(1).Text = String.Format(LangHandler.GetString("lstStatusConversionGood"), trantab(status))
+                itm.SubItems(1).Text = String.Format(LangHandler.GetString("lstStatusConversionGood"), stageNames(status))
             Else
-                itm.SubItems(1).Text = String.Format(LangHandler.GetString("lstStatusConversionBad"), trantab(status))
+                itm.SubItems(1).Text = String.Format(LangHandler.GetString("lstStatusConversionBad"), stageNames(status))
             End If
             ' The status text already in the cell is joined to the infoFile template, and the file
             ' path fills that template's placeholder.
@@ -167,7 +167,7 @@ Public Class frmMain
         cmbXWMBitrate.SelectedIndex = ActFile.xwmBitrate
         ' Types at or after XwmAudio in the enum are handled as game-format input, so the to-xwm
         ' and to-fuz options are turned off.
-        If CInt(ActFile.Type) >= CInt(AudioConverter.AudioConvertType.XwmAudio) Then
+        If ActFile.Type >= AudioConverter.AudioConvertType.XwmAudio Then
             rbConvertToFuz.Enabled = False
             rbConvertToXWM.Enabled = False
             If ActFile.Type = AudioConverter.AudioConvertType.XwmAudio Then
@@ -306,17 +306,15 @@ Public Class frmMain
     ''' </summary>
     Private Sub btnConvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConvert.Click
         If lstFiles.Items.Count = 0 Or activeConverters.Count > 0 Then Exit Sub
-        Dim newConverters As New List(Of AudioConverter)(lstFiles.CheckedItems.Count)
         rtbInfo.Clear()
         Dim i As ListViewItem
         For Each i In lstFiles.CheckedItems
-            newConverters.Add(New AudioConverter)
-            Dim converter As AudioConverter = newConverters(newConverters.Count - 1)
+            Dim converter As New AudioConverter
             ' The converter and itm locals are declared inside the loop so each lambda captures
             ' its own row and converter, not the last one.
             Dim itm As ListViewItem = i
             ' Finished with code 4 marks the end of a file and drops its converter. Other codes
-            ' report a finished stage and index trantab in UpdateStatus.
+            ' report a finished stage and index stageNames in UpdateStatus.
             AddHandler converter.Finished, Sub(code As Integer)
                                                SyncLock activeConverters
                                                    If code = 4 Then activeConverters.Remove(converter)
